@@ -101,7 +101,7 @@ Module functions
         ' in any letter case.
         For Each tFilename In Directory.GetFiles(myPath, "*.MDX", SearchOption.TopDirectoryOnly)
             If (tFilename.ToUpper.EndsWith("PDPETLEX.MDX") Or tFilename.ToUpper.EndsWith("PROJEKTE.MDX")) = False Then
-                File.Delete(tFilename)
+                System.IO.File.Delete(tFilename)
             End If
         Next tFilename
         Return True
@@ -295,6 +295,33 @@ L0:
 fehler:
         MsgBox("Fehler in CallInternetServer")
         Return False
+    End Function
+
+    ''' <summary>
+    ''' Downloads sFile from the update server and extracts it into the UHYDRO folder, for the test
+    ''' tables after deleting their old .MDX indexes. False if UHYDRO is to keep running or the download
+    ''' or the extraction fails.
+    ''' </summary>
+    Public Function InstallUpdate(sFile As String, bPD As Boolean) As Boolean
+        If TestUhydro() Then
+            If MsgBox("UHYDRO läuft noch. Soll UHYDRO beendet werden?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.No Then Return False
+            KillUhydro()
+        End If
+        Dim sTemp As String = Path.GetTempFileName()
+        Try
+            My.Computer.Network.DownloadFile(Hauptform.lblUHYDROurlWWW.Text & sFile, sTemp, "", "", False, 100000, True)
+            If bPD Then DeleteMDX(Hauptform.lblUHYDROpathIST.Text)
+            Using zip As ZipFile = ZipFile.Read(sTemp)
+                zip.ExtractAll(Hauptform.lblUHYDROpathIST.Text, ExtractExistingFileAction.OverwriteSilently)
+            End Using
+            Return True
+        Catch
+            Hauptform.lblINFO.ForeColor = Color.Black
+            Hauptform.lblINFO.Text = "Update konnte nicht installiert werden."
+            Return False
+        Finally
+            System.IO.File.Delete(sTemp)
+        End Try
     End Function
 
 End Module
