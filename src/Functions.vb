@@ -86,9 +86,13 @@ Module functions
 
         Dim getResp As WebResponse = getReq.GetResponse()
         Dim sr As New StreamReader(getResp.GetResponseStream())
-        Dim strResp As String = sr.ReadToEnd()
-        sr.Close()
-        getResp.Close()
+        Dim strResp As String
+        Try
+            strResp = sr.ReadToEnd()
+        Finally
+            sr.Close()
+            getResp.Close()
+        End Try
 
         Return strResp
     End Function
