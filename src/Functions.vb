@@ -288,7 +288,7 @@ L0:
         End If
         ' If both checks succeed, this message replaces the test-table message.
         If IsNewVersion(Hauptform.lblISTUHY_VERS.Text, Hauptform.lblWWWUHY_VER.Text) Then
-            If Hauptform.lblUHYDROpdIST.Text <> "0.0.0.0" Then
+            If Hauptform.lblISTUHY_VERS.Text <> "0.0.0.0" Then
                 Hauptform.lblINFO.ForeColor = Color.DarkGreen
                 Hauptform.lblINFO.Text = "neue UHYDRO-Version verfügbar."
             End If
