@@ -228,7 +228,7 @@ L0:
         sPDwww = sPDwww.Substring(0, sPDwww.IndexOf(vbLf) - 1)
         ' Each line is tested for both the UHYDRO and the PD entry, so their order in the file
         ' does not matter. An entry starting with "UHYDRO;;;" counts as empty and is skipped.
-        If sUHYDROwww.Substring(0, sUHYDROwww.IndexOf(";")) = "UHYDRO" And sUHYDROwww.Substring(0, 9) <> "UHYDRO;;;" Then
+        If sUHYDROwww.Substring(0, sUHYDROwww.IndexOf(";")) = "UHYDRO" AndAlso sUHYDROwww.Substring(0, 9) <> "UHYDRO;;;" Then
             'Abspalten des UHYDRO-Updates, was aber eine Versionsnummer für den UPDATER bezüglich UHYDRO und die weitere Liste enthält
             Hauptform.lblWWWUHY_DATE.Text = sUHYDROwww.Substring(sUHYDROwww.IndexOf("UHYDRO;") + 6 + 1, sUHYDROwww.IndexOf(";http:") - 7)
             ' Uppercase "ZIP;" is used when present, else lowercase "zip;". The version is the
@@ -243,7 +243,7 @@ L0:
             End If
         End If
         ' If both lines carry a UHYDRO entry, this second one overwrites the labels set above.
-        If sPDwww.Substring(0, sPDwww.IndexOf(";")) = "UHYDRO" And sPDwww.Substring(0, 9) <> "UHYDRO;;;" Then
+        If sPDwww.Substring(0, sPDwww.IndexOf(";")) = "UHYDRO" AndAlso sPDwww.Substring(0, 9) <> "UHYDRO;;;" Then
             'Abspalten des UHYDRO-Updates, was aber eine Versionsnummer für den UPDATER bezüglich UHYDRO und die weitere Liste enthält
             Hauptform.lblWWWUHY_DATE.Text = sPDwww.Substring(sPDwww.IndexOf("UHYDRO;") + 6 + 1, sPDwww.IndexOf(";http:") - 7)
             If sPDwww.IndexOf("ZIP;") = -1 Then

@@ -24,10 +24,14 @@ Public Class UpdateServer
     Private ReadOnly Server As Process
 
     Public Sub New()
-        Dim sScript As String = Path.Combine(Folder, "..", "..", "..", "..", "stubs", "update-server", "serve.py")
-        Server = Process.Start(New ProcessStartInfo("python3", sScript & " 8732") With {.UseShellExecute = False, .RedirectStandardError = True})
+        Me.New(Path.Combine(Folder, "..", "..", "..", "..", "stubs", "update-server", "serve.py") & " 8732", URL)
+    End Sub
+
+    ''' <summary>Any other server that python3 starts with these arguments and that serves current.txt at sURL.</summary>
+    Friend Sub New(sArguments As String, sURL As String)
+        Server = Process.Start(New ProcessStartInfo("python3", sArguments) With {.UseShellExecute = False, .RedirectStandardError = True})
         For i As Integer = 1 To 50
-            If IsURLAvailable(URL & "current.txt") Then Exit For
+            If IsURLAvailable(sURL & "current.txt") Then Exit For
             Threading.Thread.Sleep(100)
         Next
     End Sub

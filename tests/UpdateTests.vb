@@ -14,6 +14,23 @@ Public Class UpdateTests
     End Sub
 
     <Fact>
+    Public Sub CheckSkipsAnEmptyTestTableEntry()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(sDir)
+        File.WriteAllText(Path.Combine(sDir, "current.txt"), "UHYDRO;01.12.2026;http://127.0.0.1:8733/uhydro.zip;3.2.0.0;" & vbCrLf & "PD;;;" & vbCrLf)
+        Using New UpdateServer("-m http.server 8733 --bind 127.0.0.1 --directory " & sDir, "http://127.0.0.1:8733/")
+            ' Closes the error MsgBox that a failed check shows, so that the test fails and does not hang.
+            Dim tClose As New Windows.Forms.Timer With {.Interval = 2000, .Enabled = True}
+            AddHandler tClose.Tick, Sub() Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).Last(Function(fm) fm.Modal).Close()
+            Dim f As Hauptform = Start("http://127.0.0.1:8733/")
+            tClose.Dispose()
+            Assert.Equal("neue UHYDRO-Version verfügbar.", f.lblINFO.Text)
+            Assert.True(f.btnUpdUhy.Enabled)
+            Assert.False(f.btnUpdPD.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OptionsAreSavedShownAndCheckedAgain()
         Dim f As Hauptform = Start(UpdateServer.URL)
         f.btnOptionen.PerformClick()
