@@ -1,8 +1,5 @@
 Imports Ionic.Zip
 Imports System.IO
-Imports System.Net.WebRequestMethods
-Imports System.Runtime.Serialization.Formatters.Binary
-Imports System.Security.Cryptography
 Imports System.Net
 
 Module functions
@@ -105,7 +102,7 @@ Module functions
         ' in any letter case.
         For Each tFilename In Directory.GetFiles(myPath, "*.MDX", SearchOption.TopDirectoryOnly)
             If (tFilename.ToUpper.EndsWith("PDPETLEX.MDX") Or tFilename.ToUpper.EndsWith("PROJEKTE.MDX")) = False Then
-                System.IO.File.Delete(tFilename)
+                File.Delete(tFilename)
             End If
         Next tFilename
         Return True
@@ -324,7 +321,7 @@ fehler:
             Hauptform.lblINFO.Text = "Update konnte nicht installiert werden."
             Return False
         Finally
-            System.IO.File.Delete(sTemp)
+            File.Delete(sTemp)
         End Try
     End Function
 
