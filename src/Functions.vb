@@ -112,32 +112,24 @@ L0:
 
     Public Function TestUhydro() As Boolean
         Dim bFound As Boolean = False
-        Dim iCount As Integer = 0
-        Dim currentProcesses() As Process = Process.GetProcesses
-        For Each aktProcess As Process In currentProcesses
+        For Each aktProcess As Process In Process.GetProcesses()
             ' The match is case-sensitive and covers every process whose name starts with
             ' "PLUSrun".
             If aktProcess.ProcessName.StartsWith("PLUSrun") Then
                 bFound = True
             End If
-            iCount += 1
         Next aktProcess
-        If bFound Then
-            Return True
-        Else
-            Return False
-        End If
+        Return bFound
     End Function
 
     ''' <summary>
     ''' Returns True no matter how many processes matched. Exceptions from Kill reach the caller.
     ''' </summary>
     Public Function KillUhydro() As Boolean
-        For Each Process As Process In Process.GetProcesses()
-            If (Process.ProcessName.StartsWith("PLUSrun")) Then
-                Process.Kill()
+        For Each aktProcess As Process In Process.GetProcesses()
+            If aktProcess.ProcessName.StartsWith("PLUSrun") Then
+                aktProcess.Kill()
             End If
-
         Next
 
         Return True
