@@ -8,10 +8,10 @@ Public Class Optionform
         Hauptform.lblUpdateIntervall.Text = cboUpdateIntervall.Text
 
         ' The INI path comes from the main window's path label.
-        WritePrivateProfileString("OnlineUpdate", "UPDSERVER", txtServerURL.Text, My.Forms.Hauptform.lblUHYDROpathIST.Text & "\UHYDRO32.INI")
-        WritePrivateProfileString("OnlineUpdate", "WWWSERVER", txtWEBSITE.Text, My.Forms.Hauptform.lblUHYDROpathIST.Text & "\UHYDRO32.INI")
+        WritePrivateProfileString("OnlineUpdate", "UPDSERVER", txtServerURL.Text, Hauptform.lblUHYDROpathIST.Text & "\UHYDRO32.INI")
+        WritePrivateProfileString("OnlineUpdate", "WWWSERVER", txtWEBSITE.Text, Hauptform.lblUHYDROpathIST.Text & "\UHYDRO32.INI")
         ' The combo box allows typing, so any text, not just a listed item, is saved.
-        WritePrivateProfileString("OnlineUpdate", "UPDATEINTERVALL", cboUpdateIntervall.Text, My.Forms.Hauptform.lblUHYDROpathIST.Text & "\UHYDRO32.INI")
+        WritePrivateProfileString("OnlineUpdate", "UPDATEINTERVALL", cboUpdateIntervall.Text, Hauptform.lblUHYDROpathIST.Text & "\UHYDRO32.INI")
 
         CallInternetServer()
 
